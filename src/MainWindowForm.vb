@@ -25,6 +25,9 @@ Public Class MainWindowForm
 
     Private Sub MainWindowForm_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         exit_flag = True
+        ' Mono's NotifyIcon does not join the components container, so it is disposed here: left to
+        ' its finalizer, it fails after the window system has shut down.
+        NotifyIcon1.Dispose()
     End Sub
 
     Private Sub MainWindowForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -207,6 +207,9 @@ Public Class Settings
                 If Not IsNumeric(interval_) Or interval_ < 0 Or interval_ > 9999 Then interval_ = 0
                 For Each bag In root.Elements(screens_name).Descendants("Screen")
                     Dim screenstring As String = bag.Elements(screen_name_name).Value
+                    ' A monitor that is no longer attached is skipped: asking GetScreenByName for it
+                    ' would rebuild the list and call Load again, without end.
+                    If Not screens.Exists(Function(s) s.Name = screenstring) Then Continue For
                     For Each e In bag.Elements(resources_name).Descendants("Resource")
                         GetScreenByName(screenstring).AddImageResource(e.Value)
                     Next
