@@ -74,7 +74,7 @@ Partial Class Settings
             If images.Count = 0 Then Return ""
             If Shuffle And images.Count > 1 Then
                 Dim other = random.Next(images.Count - 1)
-                If other >= Math.Max(ImageIndex, 0) Mod images.Count Then other += 1
+                If other >= CurrentPosition(images.Count) Then other += 1
                 ImageIndex = other
             Else
                 ImageIndex = (Math.Max(ImageIndex, -1) + 1) Mod images.Count
@@ -83,12 +83,20 @@ Partial Class Settings
         End Function
 
         ''' <summary>
-        ''' The image at ImageIndex, wrapped when a removal left the index beyond the list.
+        ''' The image at ImageIndex, without moving it.
         ''' </summary>
         Public Function GetCurrentImage() As String
             Dim images = ListImages()
             If images.Count = 0 Then Return ""
-            Return images(Math.Max(ImageIndex, 0) Mod images.Count)
+            Return images(CurrentPosition(images.Count))
+        End Function
+
+        ''' <summary>
+        ''' Where ImageIndex points among this many images: the first before any change, wrapped
+        ''' when a removal left it beyond the list.
+        ''' </summary>
+        Private Function CurrentPosition(ByVal count As Integer) As Integer
+            Return Math.Max(ImageIndex, 0) Mod count
         End Function
 
         ''' <summary>
