@@ -82,6 +82,13 @@ Public Class MainWindowForm
         Dim rect As Rectangle
         Dim point As Point
 
+        ' The old panel is disposed with its labels and their fonts, so no rebuild leaves handles behind.
+        For Each old_panel As Control In Me.Controls.Find("ScreensPanel", False)
+            For Each old_label As Control In old_panel.Controls
+                old_label.Font.Dispose()
+            Next
+            old_panel.Dispose()
+        Next
         Me.Controls.RemoveByKey("ScreensPanel")
 
         Dim ScreensPanel As New Panel()
@@ -129,6 +136,9 @@ Public Class MainWindowForm
 
         Dim screen_name As String
         Dim i = 0
+
+        ' A selected monitor that is no longer attached gives way to the primary.
+        If selected_screen >= Screen.AllScreens.Length Then selected_screen = Array.IndexOf(Screen.AllScreens, Screen.PrimaryScreen)
 
         For Each scr As Screen In Screen.AllScreens
             Dim label As ScreenLabel = New ScreenLabel()
@@ -414,6 +424,7 @@ Public Class MainWindowForm
         aboutForm.Location = New Point((Me.Width - aboutForm.Width) / 2 + Location.X, (Me.Height - aboutForm.Height) / 2 + Location.Y + 2)
 
         aboutForm.ShowDialog()
+        aboutForm.Dispose()
     End Sub
 
     Private Sub AutoStartCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoStartCheckBox.CheckedChanged

@@ -204,7 +204,6 @@ Public Class Settings
         If IO.File.Exists(Me.config_path & "\config.xml") Then
             Try
                 Dim root As XElement = XDocument.Load(Me.config_path & "\config.xml").Root
-                If Not IsNumeric(interval_) Or interval_ < 0 Or interval_ > 9999 Then interval_ = 0
                 For Each bag In root.Elements(screens_name).Descendants("Screen")
                     Dim screenstring As String = bag.Elements(screen_name_name).Value
                     ' A monitor that is no longer attached is skipped: asking GetScreenByName for it
@@ -223,6 +222,7 @@ Public Class Settings
                 ' Global values are read after the screens, so a failure in any Screen leaves
                 ' Interval and LastUpdate at their current values.
                 interval_ = Integer.Parse(root.Elements(global_name).Elements(interval_name).Value)
+                If Not IsNumeric(interval_) Or interval_ < 0 Or interval_ > 9999 Then interval_ = 0
                 lastupdate_ = Date.FromBinary(root.Elements(global_name).Elements(lastupdate_name).Value)
             Catch ex As Exception
                 MsgBox("Config file is corrupted. Reverting back to defaults.")

@@ -56,6 +56,7 @@ Public Class _win32
     ''' Field order and marshaled sizes must match the native layout. Reordering or retyping a field
     ''' shifts every later offset.
     ''' </summary>
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode)>
     Public Structure _tagCOMPONENT
         ''' <summary>
         ''' Expected to hold the marshaled size of the structure before it is passed to native code.

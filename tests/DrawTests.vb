@@ -86,6 +86,7 @@ Public Class DrawTests
         fixture.Settle()
 
         fixture.Output.Clear()
+        Dim panel = fixture.Ui(Function() fixture.Form.Controls.Find("ScreensPanel", True).First())
         fixture.Ui(Sub()
                        fixture.Form.Visible = True
                        fixture.Form.UpdateButton.PerformClick()
@@ -93,6 +94,8 @@ Public Class DrawTests
                    End Sub)
         WindowFixture.WaitFor(Function() fixture.Ui(Function() fixture.Form.UpdateButton.Enabled), "the button to come back")
         fixture.Ui(Sub() fixture.Form.Visible = False)
+        ' The tick rebuilt the screens panel and disposed the old one.
+        Assert.True(panel.IsDisposed)
 
         Dim line = fixture.Output.ToString().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last().Trim()
         Dim shown = Text.RegularExpressions.Regex.Match(line, "^ActiveDesktop: wallpaper (.+\.bmp) style (\d+)$")

@@ -53,7 +53,14 @@ Public Class WindowTests
                        Assert.Equal(Color.Navy.ToArgb, setting.GetBGColor(first).ToArgb)
                        fixture.Form.Visible = False
                    End Sub)
-        ClickLabel(Array.IndexOf(Screen.AllScreens, Screen.PrimaryScreen))
+
+        ' A rebuild that finds the selected monitor gone (unplugged) selects the primary again.
+        fixture.Ui(Sub()
+                       GetType(MainWindowForm).GetField("selected_screen", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(fixture.Form, Screen.AllScreens.Length)
+                       GetType(MainWindowForm).GetMethod("UpdateScreens", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(fixture.Form, Nothing)
+                   End Sub)
+        Dim primary = Array.IndexOf(Screen.AllScreens, Screen.PrimaryScreen)
+        Assert.Equal(Enumerable.Range(0, Screen.AllScreens.Length).Select(Function(i) i = primary), Labels().Select(Function(l) l.Selected))
         fixture.Settle()
     End Sub
 
