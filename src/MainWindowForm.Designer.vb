@@ -142,7 +142,7 @@ Partial Class MainWindowForm
         '
         Me.LineShape2.BorderColor = System.Drawing.Color.LightGray
         Me.LineShape2.Cursor = System.Windows.Forms.Cursors.Default
-        Me.LineShape2.Name = "LineShape1"
+        Me.LineShape2.Name = "LineShape2"
         Me.LineShape2.X1 = 26
         Me.LineShape2.X2 = 475
         Me.LineShape2.Y1 = 401

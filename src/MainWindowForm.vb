@@ -37,9 +37,9 @@ Public Class MainWindowForm
         UpdateScreens()
 
         ' Draw.Init runs on its own STA thread, not the UI thread.
-        Dim window_thread As New System.Threading.Thread(Sub() Draw.Init(Me))
-        window_thread.SetApartmentState(Threading.ApartmentState.STA)
-        window_thread.Start()
+        Dim draw_thread As New System.Threading.Thread(Sub() Draw.Init(Me))
+        draw_thread.SetApartmentState(Threading.ApartmentState.STA)
+        draw_thread.Start()
 
         ' Setting this raises SelectedIndexChanged, which sets the timer to the full preset. The
         ' lines below then override that with the remaining wait.
@@ -370,7 +370,7 @@ Public Class MainWindowForm
 
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MainWindowForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' A user close only hides the window to the tray. Exit sets can_exit first, and other
         ' close reasons such as shutdown are never cancelled.

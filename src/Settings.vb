@@ -115,8 +115,8 @@ Public Class Settings
         Return GetScreenByName(screen_name).BGColor
     End Function
 
-    Public Sub SetShuffle(ByVal screen_name, ByVal bool)
-        GetScreenByName(screen_name).Shuffle = bool
+    Public Sub SetShuffle(ByVal screen_name, ByVal shuffle)
+        GetScreenByName(screen_name).Shuffle = shuffle
         Save()
     End Sub
 

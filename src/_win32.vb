@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 
 Public Class _win32
-#Region "IADesktopWallpaper constants"
+#Region "IActiveDesktop constants"
     Public Const AD_APPLY_BUFFERED_REFRESH As Integer = &H10
     ''' <summary>
     ''' Combines save, HTML generation and refresh (1 Or 2 Or 4 = 7). Force, buffered and dynamic
@@ -51,7 +51,7 @@ Public Class _win32
     Public Const WPSTYLE_STRETCH As Integer = 2
     Public Const WPSTYLE_TILE As Integer = 1
 #End Region
-#Region "IADesktopWallpaper structures"
+#Region "IActiveDesktop structures"
     ''' <summary>
     ''' Field order and marshaled sizes must match the native layout. Reordering or retyping a field
     ''' shifts every later offset.
