@@ -70,7 +70,7 @@ Public Class MainWindowForm
         Dim rt As DialogResult = FolderBrowserDialog1.ShowDialog()
         If rt = DialogResult.OK Then
 
-            setting.AddImageResource(DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName, FolderBrowserDialog1.SelectedPath)
+            setting.AddImageResource(Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName, FolderBrowserDialog1.SelectedPath)
 
             RefreshResources()
 
@@ -174,16 +174,14 @@ Public Class MainWindowForm
 
         selected_screen = sender.Index
 
-        Dim scrname = DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName
-
         ' If the number of screens changed since the panel was built, the layout is rebuilt
         ' instead of being selected.
-        If DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Count <> Screen.AllScreens.Count Then
+        If Me.Controls.Find("ScreensPanel", True).First().Controls.Count <> Screen.AllScreens.Count Then
             UpdateScreens()
             Exit Sub
         End If
 
-        For Each lbl In DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls
+        For Each lbl In Me.Controls.Find("ScreensPanel", True).First().Controls
             lbl.Selected = False
         Next
 
@@ -195,20 +193,20 @@ Public Class MainWindowForm
 
     Private Sub RefreshResources()
 
-        If Not IsNothing(DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen)) Then
+        If Not IsNothing(Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen)) Then
 
             ' The list is about to be cleared, so nothing is selected. SelectedIndexChanged
             ' enables the button again.
             ResourcesRemoveButton.Enabled = False
             ResourcesListBox.Items.Clear()
 
-            For Each res In setting.ListImageResources(DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName)
+            For Each res In setting.ListImageResources(Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName)
                 ResourcesListBox.Items.Add(res)
             Next
 
-            Dim scr = DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName
+            Dim scr = Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName
 
-            Dim rb = DirectCast(Me.Controls.Find("ImageSizingRadio" & CInt(setting.GetImageSizing(scr)), True).First(), RadioButton)
+            Dim rb = DirectCast(Me.Controls.Find("ImageSizingRadio" & setting.GetImageSizing(scr), True).First(), RadioButton)
             rb.Checked = True
 
             BGColorLabel.BackColor = setting.GetBGColor(scr)
@@ -227,7 +225,7 @@ Public Class MainWindowForm
             ' with other extensions are ignored.
             Select Case UCase(System.IO.Path.GetExtension(OpenFileDialog1.FileName))
                 Case ".JPG", ".PNG", ".BMP"
-                    setting.AddImageResource(DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName, OpenFileDialog1.FileName)
+                    setting.AddImageResource(Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName, OpenFileDialog1.FileName)
                     RefreshResources()
             End Select
 
@@ -238,7 +236,7 @@ Public Class MainWindowForm
 
         ' Removes by list position, so the order of ListImageResources must match the indexing
         ' used by RemoveImageResource.
-        setting.RemoveImageResource(DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName, ResourcesListBox.SelectedIndex)
+        setting.RemoveImageResource(Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName, ResourcesListBox.SelectedIndex)
         RefreshResources()
 
     End Sub
@@ -255,11 +253,11 @@ Public Class MainWindowForm
                 If File.Exists(fileList(i)) Then
                     Select Case UCase(System.IO.Path.GetExtension(fileList(i)))
                         Case ".JPG", ".PNG", ".BMP"
-                            setting.AddImageResource(DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName, fileList(i))
+                            setting.AddImageResource(Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName, fileList(i))
                             RefreshResources()
                     End Select
                 ElseIf Directory.Exists(fileList(i)) Then
-                    setting.AddImageResource(DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName, fileList(i))
+                    setting.AddImageResource(Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName, fileList(i))
                     RefreshResources()
                 End If
             Next
@@ -329,21 +327,21 @@ Public Class MainWindowForm
 
     Private Sub ImageSizingRadio0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageSizingRadio0.CheckedChanged
 
-        Dim scr = DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName
+        Dim scr = Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName
         setting.SetImageSizing(scr, 0)
 
     End Sub
 
     Private Sub ImageSizingRadio1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageSizingRadio1.CheckedChanged
 
-        Dim scr = DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName
+        Dim scr = Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName
         setting.SetImageSizing(scr, 1)
 
     End Sub
 
     Private Sub ImageSizingRadio2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageSizingRadio2.CheckedChanged
 
-        Dim scr = DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName
+        Dim scr = Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName
         setting.SetImageSizing(scr, 2)
 
     End Sub
@@ -363,7 +361,7 @@ Public Class MainWindowForm
         bgcolor_dialog.Color = BGColorLabel.BackColor
 
         If bgcolor_dialog.ShowDialog() = DialogResult.OK Then
-            Dim scr = DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName
+            Dim scr = Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName
             setting.SetBGColor(scr, bgcolor_dialog.Color)
             BGColorLabel.BackColor = bgcolor_dialog.Color
         End If
@@ -452,7 +450,7 @@ Public Class MainWindowForm
 
 
     Private Sub ShuffleCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShuffleCheckBox.CheckedChanged
-        Dim scr = DirectCast(Me.Controls.Find("ScreensPanel", True).First(), Panel).Controls.Item(selected_screen).ScreenName
+        Dim scr = Me.Controls.Find("ScreensPanel", True).First().Controls.Item(selected_screen).ScreenName
         setting.SetShuffle(scr, ShuffleCheckBox.Checked)
     End Sub
 End Class

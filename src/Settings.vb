@@ -7,7 +7,7 @@ Imports System.Xml.Linq
 ''' </summary>
 Public Class Settings
     'Shared settings defined here
-    Private config_path = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData).ToString + "\Wandigo"
+    Private config_path = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) + "\Wandigo"
     Private screens As New List(Of Screen)
     Private interval_ As Integer = 4
     Private lastupdate_ As Date
@@ -93,8 +93,7 @@ Public Class Settings
     End Function
 
     Public Function GetCurrentImage(ByVal screen_name) As String
-        Dim img = GetScreenByName(screen_name).GetCurrentImage
-        Return img
+        Return GetScreenByName(screen_name).GetCurrentImage
     End Function
 
     Public Sub SetImageSizing(ByVal screen_name, ByVal image_sizing_mode)
