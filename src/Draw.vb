@@ -17,7 +17,7 @@ Module Draw
                 Dim screens As New List(Of KeyValuePair(Of String, Rectangle))
                 For Each scr In Screen.AllScreens
                     Dim devicename = scr.DeviceName
-                    If devicename.IndexOf(Chr(0)) >= 0 Then devicename = devicename.Substring(0, devicename.IndexOf(Chr(0)))
+                    If devicename.IndexOf(ControlChars.NullChar) >= 0 Then devicename = devicename.Substring(0, devicename.IndexOf(ControlChars.NullChar))
                     screens.Add(New KeyValuePair(Of String, Rectangle)(devicename, scr.Bounds))
                 Next
                 Using wallpaper = MakeWallpaper(screens)

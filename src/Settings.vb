@@ -38,7 +38,7 @@ Public Class Settings
             Dim devicename = scr.DeviceName
             ' DeviceName can carry trailing null characters. Cutting at the first one keeps names
             ' equal to the Name values saved by earlier runs.
-            If devicename.IndexOf(Chr(0)) >= 0 Then devicename = devicename.Substring(0, devicename.IndexOf(Chr(0)))
+            If devicename.IndexOf(ControlChars.NullChar) >= 0 Then devicename = devicename.Substring(0, devicename.IndexOf(ControlChars.NullChar))
             screens.Add(New Screen(devicename))
         Next
         ' Load only fills screens whose names are already in the list, so it must run after the
@@ -60,7 +60,7 @@ Public Class Settings
         screens.Clear()
         For Each scr In System.Windows.Forms.Screen.AllScreens
             Dim devicename = scr.DeviceName
-            If devicename.IndexOf(Chr(0)) >= 0 Then devicename = devicename.Substring(0, devicename.IndexOf(Chr(0)))
+            If devicename.IndexOf(ControlChars.NullChar) >= 0 Then devicename = devicename.Substring(0, devicename.IndexOf(ControlChars.NullChar))
             screens.Add(New Screen(devicename))
         Next
         Load()

@@ -82,7 +82,7 @@ Public Class WindowFixture
     End Sub
 
     Public Shared Function ScreenName(ByVal index As Integer) As String
-        Return Screen.AllScreens(index).DeviceName.Split(Chr(0))(0)
+        Return Screen.AllScreens(index).DeviceName.Split(ControlChars.NullChar)(0)
     End Function
 
     ''' <summary>
